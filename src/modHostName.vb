@@ -1,0 +1,34 @@
+Imports System.Windows.Forms
+Imports Microsoft.Win32
+Imports System.Management
+Public Class modHostName
+    Public IP As String
+    Public lvi As ListViewItem
+    Public tc As ThreadCounter
+    Public rtf As RichTextBox
+
+    Private host As String
+    Private dns As System.Net.Dns
+    Private entry As System.Net.IPHostEntry
+
+    ''' <summary>
+    ''' This column needs only reverse DNS and makes no WMI call.
+    ''' </summary>
+    Public Sub MainHostNames()
+
+        Try
+            entry = System.Net.Dns.GetHostByAddress(IP)
+            host = entry.HostName
+        Catch ex As Exception
+            ' Any lookup failure, including an unparsable IP string, writes this text.
+            host = "n.a. / unbekannt / unknown"
+        End Try
+
+        Dim sub_5 As New ListViewItem.ListViewSubItem()
+        sub_5.Text = host
+        lvi.SubItems.Add(sub_5)
+
+        tc.Tc += 1
+    End Sub
+
+End Class

@@ -1,0 +1,80 @@
+Imports System.Windows.Forms
+Imports Microsoft.Win32
+Imports System.Management
+Public Class modOS
+    Public IP As String
+    Public lvi As ListViewItem
+    Public tc As ThreadCounter
+    Public rtf As RichTextBox
+
+    Private host As String
+    Private dns As System.Net.Dns
+    Private entry As System.Net.IPHostEntry
+    Dim ainfo As New AssemblyInfo
+
+    Private s As String
+    Private stdbl, sselect As String
+
+    Private objWMI As Object ' Object für das WMI Objekt 
+    Private objErgebnis As Object ' Ergebnisobjekt 
+    Private objInstances As Object ' Objektzähler 
+    Private strComputer As String = Environment.MachineName ' Rechnername 
+
+    Private cpuid, s2, s3, s3SR, s4, s6, Family, CPUType, MemType, StatusInfo As String
+    Private strUser, strPassword, strIndex As String
+    Private strWQL As New System.Management.ObjectQuery()
+    Private collResult, collResult2 As Object
+    Private objDevice As Object
+    Private s4DT As String
+
+    ' Unterschlüssel adressieren über SubKey und anschließend mit Subkey.Getvalue lesen
+    Private reg, key, subkey As Microsoft.Win32.RegistryKey
+
+    ''' <summary>
+    ''' Every path appends exactly one sub-item before the counter is raised, which keeps the
+    ''' columns aligned.
+    ''' </summary>
+    Public Sub MainOSNames()
+
+        Try
+            ' WMI is reached through the reverse-resolved name. A missing reverse DNS entry yields
+            ' the fallback text.
+            entry = System.Net.Dns.GetHostByAddress(IP)
+            host = CStr(osINFO(entry.HostName))
+        Catch ex As Exception
+            host = "unbekannt/n.a."
+        End Try
+
+        Dim sub_5 As New ListViewItem.ListViewSubItem()
+        sub_5.Text = host
+        lvi.SubItems.Add(sub_5)
+        tc.Tc += 1
+    End Sub
+
+    Function osINFO(ByVal Hostname As String)
+        ' Objekt initalisieren
+        Dim strCaption As String ' Hilfsvariable (Exemplare)
+        ' Connection or enumeration errors are discarded, and the function then returns Nothing.
+        Try
+            objWMI = GetObject("winmgmts:\\" & Hostname)
+            ' Instances eines Objektes holen
+            objErgebnis = objWMI.InstancesOf("Win32_OperatingSystem")
+            For Each objInstances In objErgebnis
+                ' An instance whose Caption cannot be read throws here and is skipped.
+                Try
+                    strCaption = objInstances.Caption.ToString
+                    If strCaption.StartsWith("") Then
+                        strCaption = LTrim(strCaption)
+                    End If
+                    ' The last instance wins. Because s is a field, an earlier call's value is
+                    ' kept if every instance is skipped.
+                    s = strCaption
+                Catch ex As Exception
+                End Try
+            Next
+            Return s
+        Catch ex As Exception
+        End Try
+    End Function
+
+End Class
