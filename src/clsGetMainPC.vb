@@ -336,7 +336,7 @@ Public Class mainXInterface
 
                 ' Sizes each column to fit both its header and its contents, so it is done after
                 ' all text is filled in.
-                pelvaLia.API.SendMessage(listv.Handle, LVM.SETCOLUMNWIDTH, i, API.LVSCW_AUTOSIZE_USEHEADER)
+                pelvaLia.API.SendMessage(listv.Handle, LVM.LVM_SETCOLUMNWIDTH, i, LVM.LVSCW_AUTOSIZE_USEHEADER)
 
             Next
 
@@ -503,7 +503,7 @@ Public Class mainRoleInterface
             Dim i As Integer
             For i = 0 To listv.Columns.Count - 1
 
-                pelvaLia.API.SendMessage(listv.Handle, LVM.SETCOLUMNWIDTH, i, API.LVSCW_AUTOSIZE_USEHEADER)
+                pelvaLia.API.SendMessage(listv.Handle, LVM.LVM_SETCOLUMNWIDTH, i, LVM.LVSCW_AUTOSIZE_USEHEADER)
 
             Next
 

@@ -108,10 +108,10 @@ Public Class fmSplash
                 Dim trialvalid As Date = installDate.AddDays(10)
                 Me.lblstatus.Text = "Trial valid until: " & trialvalid.ToShortDateString
                 Dim diff As Integer
-                ' Counts whole days, truncated. Installed 09:00 on day 1, the trial ends 09:00
-                ' on day 11; at 10:00 on day 3 this shows 7. After expiry the count is
-                ' negative.
-                diff = DateDiff(DateInterval.Day, Now, trialvalid)
+                ' Counts whole days from the start of today, truncated, so the day of
+                ' installation shows 10. Installed 09:00 on day 1, the trial ends 09:00 on day
+                ' 11; at 10:00 on day 3 this shows 8. After expiry the count is 0 or negative.
+                diff = DateDiff(DateInterval.Day, Today, trialvalid)
                 lblstatus.Text = Me.lblstatus.Text & "      " & vbCrLf & vbCrLf & diff & " Days left!"
                 ' Paints the status text before the modal prompt can block the UI thread.
                 Me.Refresh()
