@@ -21,7 +21,7 @@ Public Class GetMACUI
         ' the device as missing.
         lvi.SubItems.Add(lvsi)
         ' The caller waits until this shared count reaches the number of started workers.
-        tc.Tc += 1
+        Threading.Interlocked.Increment(tc.Tc)
         Catch ex As Exception
             
         End Try

@@ -60,12 +60,16 @@ Public Class InProgress
             If pDirection = False Then
                 gra.FillRectangle(Brbottum2top, rect)
 
+                ' The panel is drawn on its own thread, since X11 under Mono takes no drawing from
+                ' two threads at once.
+                progressPanel.Invoke(New MethodInvoker(Sub()
                 progressPanel.CreateGraphics.DrawImage(pBitmap, plocation, 0)
                 ' This paints over the trail left behind the block, from the panel's left edge up
                 ' to the block.
                 progressPanel.CreateGraphics.FillRectangle( _
                 progBrush, 0, 0, _
                 plocation - 1, progressPanel.Height)
+                                                       End Sub))
 
                 ' With a 25 ms pause and step 3, a 200 pixel panel takes about 67 steps, roughly
                 ' 1.7 seconds per sweep.
@@ -84,11 +88,13 @@ Public Class InProgress
             Else
                 gra.FillRectangle(Brtop2bot, rect)
 
+                progressPanel.Invoke(New MethodInvoker(Sub()
                 progressPanel.CreateGraphics.DrawImage(pBitmap, plocation, 0)
                 progressPanel.CreateGraphics.FillRectangle( _
                 progBrush, plocation + w + 1, 0, _
                 progressPanel.Width - (plocation + 1), _
                 progressPanel.Height)
+                                                       End Sub))
 
                 System.Threading.Thread.Sleep(25)
                 plocation = plocation - increment

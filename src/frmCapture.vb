@@ -15,6 +15,85 @@ Public Class frmCapture
         Application.Run(New frmCapture)
     End Sub
 
+    ''' <summary>The running scan; tests wait for it to end.</summary>
+    Friend scanThread As Threading.Thread
+    Private inventoryScan As mainXInterface
+    Private progress As New InProgress
+
+    ''' <summary>
+    ''' Runs a scan's mainStart on a worker thread, since it waits for its own workers, while the
+    ''' progress panel moves. The list is not painted until the scan has ended: under Mono a
+    ''' control takes no painting and changing from two threads at once.
+    ''' </summary>
+    Private Sub RunScan(ByVal mainStart As Threading.ThreadStart)
+        progress.progressPanel = progressPanel
+        progress.StartProgress()
+        ' The list's scroll bars are made here, on the window's thread: under Mono a window made on
+        ' a scan's thread is never painted.
+        lvResult.Columns.Add("", lvResult.Width * 2, HorizontalAlignment.Left)
+        For i As Integer = 1 To lvResult.Height
+            lvResult.Items.Add("")
+        Next
+        lvResult.Refresh()
+        lvResult.Clear()
+        lvResult.BeginUpdate()
+        scanThread = New Threading.Thread(Sub()
+                                              Try
+                                                  mainStart()
+                                              Catch ex As Exception
+                                                  StatusBar1.Panels(0).Text = ex.Message
+                                              End Try
+                                              BeginInvoke(New MethodInvoker(AddressOf EndScan))
+                                          End Sub)
+        scanThread.IsBackground = True
+        scanThread.Start()
+    End Sub
+
+    Private Sub EndScan()
+        progress.StopProgress()
+        lvResult.EndUpdate()
+    End Sub
+
+    Private Sub mnuScanMac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuScanMac.Click
+        Dim scan As New mainInterface
+        scan.subnet = txtSubnet.Text
+        scan.listv = lvResult
+        scan.sbar = StatusBar1
+        scan.rtf = rtfLog
+        scan.Seperator = "-"
+        RunScan(AddressOf scan.mainStart)
+    End Sub
+
+    Private Sub mnuScanInventory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuScanInventory.Click
+        inventoryScan = New mainXInterface
+        inventoryScan.subnet = txtSubnet.Text
+        inventoryScan.listv = lvResult
+        inventoryScan.sbar = StatusBar1
+        inventoryScan.rtf = rtfLog
+        inventoryScan.PBAR = ProgressBar1
+        inventoryScan.Seperator = "-"
+        ProgressBar1.Visible = True
+        RunScan(AddressOf inventoryScan.mainStart)
+    End Sub
+
+    Private Sub mnuScanRoles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuScanRoles.Click
+        Dim scan As New mainRoleInterface
+        scan.subnet = txtSubnet.Text
+        scan.listv = lvResult
+        scan.sbar = StatusBar1
+        scan.rtf = rtfLog
+        scan.Seperator = "-"
+        RunScan(AddressOf scan.mainStart)
+    End Sub
+
+    Private Sub mnuScanStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuScanStop.Click
+        If Not inventoryScan Is Nothing Then inventoryScan._StopRequest = True
+    End Sub
+
+    Private Sub lvResult_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvResult.ColumnClick
+        lvResult.ListViewItemSorter = New ListviewItemComparer(e.Column)
+    End Sub
+
     Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         Me.Close()
     End Sub
@@ -29,4 +108,41 @@ Public Class frmCapture
         f.ShowDialog()
     End Sub
 
+End Class
+
+''' <summary>
+''' The inventory scan's progress bar. Under Mono, setting Value repaints at once on the calling
+''' thread; the scan sets it from its worker thread, so the repaint is handed to the window's thread.
+''' </summary>
+Public Class ScanProgressBar
+    Inherits ProgressBar
+
+    Public Overrides Sub Refresh()
+        If InvokeRequired Then
+            BeginInvoke(New MethodInvoker(AddressOf MyBase.Refresh))
+        Else
+            MyBase.Refresh()
+        End If
+    End Sub
+End Class
+
+''' <summary>
+''' The scans' log. They write its text from their worker thread; under Mono the text is changed
+''' on the window's thread, so that it is not changed while it is painted.
+''' </summary>
+Public Class ScanLog
+    Inherits RichTextBox
+
+    Public Overrides Property Text() As String
+        Get
+            Return MyBase.Text
+        End Get
+        Set(ByVal value As String)
+            If InvokeRequired Then
+                Invoke(New MethodInvoker(Sub() MyBase.Text = value))
+            Else
+                MyBase.Text = value
+            End If
+        End Set
+    End Property
 End Class

@@ -59,7 +59,7 @@ Public Class modCPU
         NewItem.Text = host
         lvi.SubItems.Add(NewItem)
         ' Must run on every path, or the caller's wait for tc.Tc to reach mcol.Count never ends.
-        tc.Tc += 1
+        Threading.Interlocked.Increment(tc.Tc)
     End Sub
     ''' <summary>
     ''' If the connection or query fails, this returns Nothing.

@@ -28,7 +28,7 @@ Public Class modHostName
         sub_5.Text = host
         lvi.SubItems.Add(sub_5)
 
-        tc.Tc += 1
+        Threading.Interlocked.Increment(tc.Tc)
     End Sub
 
 End Class

@@ -49,7 +49,7 @@ Public Class modNET
         sub_5.Text = host
         lvi.SubItems.Add(sub_5)
 
-        tc.Tc += 1
+        Threading.Interlocked.Increment(tc.Tc)
     End Sub
 
     Function CPUINFO(ByVal Hostname As String)

@@ -48,7 +48,7 @@ Public Class modRole
         sub_5.Text = host
         lvi.SubItems.Add(sub_5)
 
-        tc.Tc += 1
+        Threading.Interlocked.Increment(tc.Tc)
     End Sub
 
     ''' <summary>

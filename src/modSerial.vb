@@ -50,7 +50,7 @@ Public Class modSerial
         lvi.SubItems.Add(sub_5)
 
         ' This count is raised only after the sub-item exists.
-        tc.Tc += 1
+        Threading.Interlocked.Increment(tc.Tc)
     End Sub
 
     Function osINFO(ByVal Hostname As String)

@@ -48,6 +48,14 @@ Module Ui
         Return WaitFor(Function(f) TypeOf f Is T, seconds)
     End Function
 
+    Public Sub WaitUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20)
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do Until condition()
+            If Now > until Then Throw New TimeoutException("The condition did not come true.")
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
     ''' <summary>The next message box, with its text.</summary>
     Public Function WaitForMessage(Optional ByVal seconds As Integer = 20) As Form
         Return WaitFor(Function(f) f.GetType().Name = "MessageBoxForm", seconds)
