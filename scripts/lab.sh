@@ -36,6 +36,8 @@ up() {
   host po-scan 192.0.2.10 02:00:00:00:00:10
   host po-h1 192.0.2.21 02:00:00:00:00:21
   host po-h2 192.0.2.22 02:00:00:00:00:22
+  # A default route to an address that no lab host holds, for the Internet connection check.
+  ip -n po-scan route add default via 192.0.2.1
   mkdir -p /etc/netns/po-scan
   printf '127.0.0.1 localhost\n192.0.2.10 scanner\n192.0.2.21 labhost1\n192.0.2.22 labhost2\n' > /etc/netns/po-scan/hosts
   printf 'nameserver 127.0.0.1\n' > /etc/netns/po-scan/resolv.conf

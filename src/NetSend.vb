@@ -18,10 +18,10 @@ Public Class NetSend
     ' Declarations
     '
     Declare Unicode Function NetMessageBufferSend Lib "NETAPI32.dll" ( _
-        ByVal servername As String, _
-        ByVal msgname As String, _
-        ByVal fromname As String, _
-        ByVal buf As String, ByVal buflen As Integer) As Integer
+        <MarshalAs(UnmanagedType.LPWStr)> ByVal servername As String, _
+        <MarshalAs(UnmanagedType.LPWStr)> ByVal msgname As String, _
+        <MarshalAs(UnmanagedType.LPWStr)> ByVal fromname As String, _
+        <MarshalAs(UnmanagedType.LPWStr)> ByVal buf As String, ByVal buflen As Integer) As Integer
     '
     Public Shared Function Send(ByVal destination As String, ByVal From As String, ByVal message As String) As String
         '

@@ -20,6 +20,15 @@ Partial Public Class frmCapture
     Friend WithEvents mnuScanInventory As System.Windows.Forms.MenuItem
     Friend WithEvents mnuScanRoles As System.Windows.Forms.MenuItem
     Friend WithEvents mnuScanStop As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFwCurrent As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFwStandard As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuNetSend As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuInternet As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuOpenFiles As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuDisconnect As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCounters As System.Windows.Forms.MenuItem
+    Friend WithEvents lstCounters As System.Windows.Forms.ListBox
     Friend WithEvents pnlSubnet As System.Windows.Forms.Panel
     Friend WithEvents lblSubnet As System.Windows.Forms.Label
     Friend WithEvents txtSubnet As System.Windows.Forms.TextBox
@@ -44,6 +53,15 @@ Partial Public Class frmCapture
         Me.mnuScanInventory = New System.Windows.Forms.MenuItem
         Me.mnuScanRoles = New System.Windows.Forms.MenuItem
         Me.mnuScanStop = New System.Windows.Forms.MenuItem
+        Me.mnuTools = New System.Windows.Forms.MenuItem
+        Me.mnuFwCurrent = New System.Windows.Forms.MenuItem
+        Me.mnuFwStandard = New System.Windows.Forms.MenuItem
+        Me.mnuNetSend = New System.Windows.Forms.MenuItem
+        Me.mnuInternet = New System.Windows.Forms.MenuItem
+        Me.mnuOpenFiles = New System.Windows.Forms.MenuItem
+        Me.mnuDisconnect = New System.Windows.Forms.MenuItem
+        Me.mnuCounters = New System.Windows.Forms.MenuItem
+        Me.lstCounters = New System.Windows.Forms.ListBox
         Me.pnlSubnet = New System.Windows.Forms.Panel
         Me.lblSubnet = New System.Windows.Forms.Label
         Me.txtSubnet = New System.Windows.Forms.TextBox
@@ -59,7 +77,7 @@ Partial Public Class frmCapture
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuScan, Me.mnuOptions})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuScan, Me.mnuTools, Me.mnuOptions})
         '
         'mnuFile
         '
@@ -98,9 +116,50 @@ Partial Public Class frmCapture
         Me.mnuScanStop.Index = 3
         Me.mnuScanStop.Text = "S&top"
         '
+        'mnuTools
+        '
+        Me.mnuTools.Index = 2
+        Me.mnuTools.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFwCurrent, Me.mnuFwStandard, Me.mnuNetSend, Me.mnuInternet, Me.mnuOpenFiles, Me.mnuDisconnect, Me.mnuCounters})
+        Me.mnuTools.Text = "&Tools"
+        '
+        'mnuFwCurrent
+        '
+        Me.mnuFwCurrent.Index = 0
+        Me.mnuFwCurrent.Text = "Firewall: &current profile"
+        '
+        'mnuFwStandard
+        '
+        Me.mnuFwStandard.Index = 1
+        Me.mnuFwStandard.Text = "Firewall: &standard profile"
+        '
+        'mnuNetSend
+        '
+        Me.mnuNetSend.Index = 2
+        Me.mnuNetSend.Text = "&Net send..."
+        '
+        'mnuInternet
+        '
+        Me.mnuInternet.Index = 3
+        Me.mnuInternet.Text = "&Internet connection"
+        '
+        'mnuOpenFiles
+        '
+        Me.mnuOpenFiles.Index = 4
+        Me.mnuOpenFiles.Text = "&Open files"
+        '
+        'mnuDisconnect
+        '
+        Me.mnuDisconnect.Index = 5
+        Me.mnuDisconnect.Text = "&Disconnect file"
+        '
+        'mnuCounters
+        '
+        Me.mnuCounters.Index = 6
+        Me.mnuCounters.Text = "&Performance counters"
+        '
         'mnuOptions
         '
-        Me.mnuOptions.Index = 2
+        Me.mnuOptions.Index = 3
         Me.mnuOptions.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSettings, Me.mnuLicence})
         Me.mnuOptions.Text = "&Options"
         '
@@ -151,6 +210,13 @@ Partial Public Class frmCapture
         Me.ImageList1.Images.Add(New System.Drawing.Bitmap(16, 16))
         Me.ImageList1.Images.Add(New System.Drawing.Bitmap(16, 16))
         '
+        'lstCounters
+        '
+        Me.lstCounters.Dock = System.Windows.Forms.DockStyle.Right
+        Me.lstCounters.Name = "lstCounters"
+        Me.lstCounters.Size = New System.Drawing.Size(240, 300)
+        Me.lstCounters.TabIndex = 3
+        '
         'rtfLog
         '
         Me.rtfLog.Dock = System.Windows.Forms.DockStyle.Bottom
@@ -188,6 +254,7 @@ Partial Public Class frmCapture
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(792, 566)
         Me.Controls.Add(Me.lvResult)
+        Me.Controls.Add(Me.lstCounters)
         Me.Controls.Add(Me.pnlSubnet)
         Me.Controls.Add(Me.rtfLog)
         Me.Controls.Add(Me.ProgressBar1)

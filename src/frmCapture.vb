@@ -94,6 +94,77 @@ Public Class frmCapture
         lvResult.ListViewItemSorter = New ListviewItemComparer(e.Column)
     End Sub
 
+    Private Sub mnuFwCurrent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFwCurrent.Click
+        Dim f As New frmFirewallAuthoApps
+        f.Authorized_Applications()
+        f.Show()
+    End Sub
+
+    Private Sub mnuFwStandard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFwStandard.Click
+        Dim f As New frmFirewallAuthoApps
+        f.listApplicationAuthoriziesed()
+        f.Show()
+    End Sub
+
+    Private Sub mnuNetSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNetSend.Click
+        Dim destination As String = InputBox("Send to (computer or user name):", "Net send")
+        If destination = "" Then Exit Sub
+        Dim message As String = InputBox("Message:", "Net send")
+        MessageBox.Show(NetSend.Send(destination, Environment.MachineName, message), "Net send")
+    End Sub
+
+    Private Sub mnuInternet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInternet.Click
+        Dim check As New CheckInternetConnection
+        MessageBox.Show(check.ConnectionTypeMsg(), "Internet connection")
+    End Sub
+
+    Private Sub mnuOpenFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenFiles.Click
+        Dim files As New NetFile
+        If Not files.Open() Then Exit Sub
+        lvResult.Clear()
+        For Each header As String In New String() {"Id", "Path", "User", "Locks", "Permissions"}
+            lvResult.Columns.Add(header, 120, HorizontalAlignment.Left)
+        Next
+        Dim count As Integer = files.Count()
+        For i As Integer = 1 To count
+            Dim info As NetFile.NetFileInfo = files.Next()
+            lvResult.Items.Add(New ListViewItem(New String() {CStr(info.FileId), info.PathName, info.UserName, CStr(info.NumLocks), CStr(info.Permissions)}))
+        Next
+        files.Close()
+    End Sub
+
+    Private Sub mnuDisconnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDisconnect.Click
+        If lvResult.SelectedItems.Count <> 1 Then Exit Sub
+        Dim files As New NetFile
+        If files.Disconnect(CInt(lvResult.SelectedItems(0).Text)) Then
+            MessageBox.Show("The file was closed.", "Disconnect file")
+        Else
+            MessageBox.Show("The file could not be closed.", "Disconnect file")
+        End If
+    End Sub
+
+    Private Sub mnuCounters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCounters.Click
+        Dim categoryName As String = InputBox("Category:", "Performance counters", "Processor")
+        If categoryName = "" Then Exit Sub
+        Try
+            Dim category As New PerformanceCounterCategory(categoryName)
+            lstCounters.Items.Clear()
+            For Each instance As String In category.GetInstanceNames()
+                For Each counter As PerformanceCounter In category.GetCounters(instance)
+                    lstCounters.Items.Add(New CounterDisplayItem(counter))
+                Next
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Performance counters")
+        End Try
+    End Sub
+
+    Private Sub lstCounters_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstCounters.SelectedIndexChanged
+        Dim item As CounterDisplayItem = lstCounters.SelectedItem
+        If item Is Nothing Then Exit Sub
+        StatusBar1.Panels(0).Text = item.ToString() & ": " & item.Counter.NextValue() & "   IsCustom: " & item.IsCustom
+    End Sub
+
     Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         Me.Close()
     End Sub

@@ -48,17 +48,9 @@ Public Class SettingsTests
     Public Sub EncryptedValueDecryptsBackButDecryptKeepsItsUserCheck()
         SelectSetting("LogDirectory")
         Ui.Post(form, Sub() form.btnCrypt.PerformClick())
-        Dim box As Form = Ui.WaitFor(Function(f) f.Text = "Neue Verschluesselung")
-        Ui.OnUi(box, Sub()
-                         box.Controls.OfType(Of TextBox).First().Text = "geheim"
-                         box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                     End Sub)
-        Dim cipher As String = ""
-        Dim until As Date = Now.AddSeconds(10)
-        Do While (cipher = "" OrElse cipher = "Logs") AndAlso Now < until
-            Thread.Sleep(100)
-            cipher = form.txtSettingValue.Text
-        Loop
+        Ui.FillInput("Neue Verschluesselung", "geheim")
+        Ui.WaitUntil(Function() form.txtSettingValue.Text <> "Logs")
+        Dim cipher As String = form.txtSettingValue.Text
         Assert.NotEqual("geheim", cipher)
         Assert.Equal("geheim", encryptionKey.decrypt(cipher, "9A"))
         Ui.Post(form, Sub() form.btnDecrypt.PerformClick())

@@ -23,7 +23,7 @@ Module Ui
             Next
             Thread.Sleep(100)
         Loop
-        Throw New TimeoutException("No such window came up.")
+        Throw New TimeoutException("No such window came up; open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & " " & f.Text & " " & If(f.GetType().Name = "MessageBoxForm", MessageText(f), ""))))
     End Function
 
     ''' <summary>
@@ -54,6 +54,16 @@ Module Ui
             If Now > until Then Throw New TimeoutException("The condition did not come true.")
             Thread.Sleep(100)
         Loop
+    End Sub
+
+    ''' <summary>Answers the input box of that title with the text, as a user types it and clicks OK.</summary>
+    Public Sub FillInput(ByVal title As String, ByVal text As String)
+        Dim box As Form = WaitFor(Function(f) f.Text = title AndAlso f.Controls.OfType(Of TextBox).Any())
+        OnUi(box, Sub()
+                      box.Controls.OfType(Of TextBox).First().Text = text
+                      box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                  End Sub)
+        WaitUntil(Function() Not box.Visible)
     End Sub
 
     ''' <summary>The next message box, with its text.</summary>
