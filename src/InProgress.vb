@@ -62,13 +62,16 @@ Public Class InProgress
 
                 ' The panel is drawn on its own thread, since X11 under Mono takes no drawing from
                 ' two threads at once.
+                ' Its Graphics is disposed at once, since Mono's finalizer may not free it safely.
                 progressPanel.Invoke(New MethodInvoker(Sub()
-                progressPanel.CreateGraphics.DrawImage(pBitmap, plocation, 0)
+                Using panelGraphics As Graphics = progressPanel.CreateGraphics
+                panelGraphics.DrawImage(pBitmap, plocation, 0)
                 ' This paints over the trail left behind the block, from the panel's left edge up
                 ' to the block.
-                progressPanel.CreateGraphics.FillRectangle( _
+                panelGraphics.FillRectangle( _
                 progBrush, 0, 0, _
                 plocation - 1, progressPanel.Height)
+                End Using
                                                        End Sub))
 
                 ' With a 25 ms pause and step 3, a 200 pixel panel takes about 67 steps, roughly
@@ -89,11 +92,13 @@ Public Class InProgress
                 gra.FillRectangle(Brtop2bot, rect)
 
                 progressPanel.Invoke(New MethodInvoker(Sub()
-                progressPanel.CreateGraphics.DrawImage(pBitmap, plocation, 0)
-                progressPanel.CreateGraphics.FillRectangle( _
+                Using panelGraphics As Graphics = progressPanel.CreateGraphics
+                panelGraphics.DrawImage(pBitmap, plocation, 0)
+                panelGraphics.FillRectangle( _
                 progBrush, plocation + w + 1, 0, _
                 progressPanel.Width - (plocation + 1), _
                 progressPanel.Height)
+                End Using
                                                        End Sub))
 
                 System.Threading.Thread.Sleep(25)

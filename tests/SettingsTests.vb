@@ -49,7 +49,7 @@ Public Class SettingsTests
         SelectSetting("LogDirectory")
         Ui.Post(form, Sub() form.btnCrypt.PerformClick())
         Ui.FillInput("Neue Verschluesselung", "geheim")
-        Ui.WaitUntil(Function() form.txtSettingValue.Text <> "Logs")
+        Ui.WaitUntil(Function() form.txtSettingValue.Text <> "Logs" AndAlso form.txtSettingValue.Text <> "")
         Dim cipher As String = form.txtSettingValue.Text
         Assert.NotEqual("geheim", cipher)
         Assert.Equal("geheim", encryptionKey.decrypt(cipher, "9A"))
