@@ -7,20 +7,7 @@ Imports System.Threading
 ''' 192.0.2.10 ("scanner"), the test hosts are 192.0.2.21 ("labhost1") and 192.0.2.22 ("labhost2").
 ''' </summary>
 Public Class ScanTests
-    Implements IDisposable
-
-    Private window As frmCapture
-    Private thread As Thread
-
-    Public Sub New()
-        thread = Ui.Start(Sub() Application.Run(New frmCapture))
-        window = Ui.WaitFor(Of frmCapture)()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.CloseAll()
-        thread.Join(5000)
-    End Sub
+    Inherits MainWindowTests
 
     Private Sub Scan(ByVal menu As MenuItem, Optional ByVal whileRunning As Action = Nothing)
         Ui.OnUi(window, Sub()

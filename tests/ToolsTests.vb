@@ -5,20 +5,7 @@ Imports System.Threading
 
 ''' <summary>The tools of the main window's menu, on the scanning side of the lab.</summary>
 Public Class ToolsTests
-    Implements IDisposable
-
-    Private window As frmCapture
-    Private thread As Thread
-
-    Public Sub New()
-        thread = Ui.Start(Sub() Application.Run(New frmCapture))
-        window = Ui.WaitFor(Of frmCapture)()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.CloseAll()
-        thread.Join(5000)
-    End Sub
+    Inherits MainWindowTests
 
     Private Sub Choose(ByVal menu As MenuItem)
         Ui.Post(window, Sub() menu.PerformClick())
