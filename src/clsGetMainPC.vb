@@ -27,7 +27,6 @@ Public Class mainXInterface
         Dim f As New frmCapture
         Dim go As New GetSubnetList
         Dim ipcol As Collection = go.GetIPListInCollection(subnet)
-        ' Created here but started only after every stage has finished.
         Dim tr As New System.Threading.Thread(AddressOf ChangeColor)
 
         sbar.Panels(0).Text = "-"
@@ -321,7 +320,8 @@ Public Class mainXInterface
             Loop
         End If
         ' Runs once the last stage has finished, so it sees every MAC result.
-        tr.Start()
+        ' The window's thread recolours the list: under Mono a list changed or redrawn from two threads at once corrupts the heap.
+        listv.Invoke(New MethodInvoker(AddressOf ChangeColor))
 
 
         PBAR.Value = 0
@@ -493,7 +493,8 @@ Public Class mainRoleInterface
             System.Threading.Thread.Sleep(200)
         Loop
 
-        tr.Start()
+        ' The window's thread recolours the list: under Mono a list changed or redrawn from two threads at once corrupts the heap.
+        listv.Invoke(New MethodInvoker(AddressOf ChangeColor))
 
         Try
             sbar.Panels(0).Text = " "

@@ -83,7 +83,8 @@ Public Class mainInterface
 
         ' Runs only after both waits, so every MAC sub-item is already filled.
         thrdChangeColor = New System.Threading.Thread(AddressOf ChangeColor)
-        thrdChangeColor.Start()
+        ' The window's thread recolours the list: under Mono a list changed or redrawn from two threads at once corrupts the heap.
+        listv.Invoke(New MethodInvoker(AddressOf ChangeColor))
         Try
             sbar.Panels(0).Text = " "
             Dim iApi As New pelvaLia.API
