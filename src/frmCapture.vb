@@ -184,6 +184,7 @@ End Class
 ''' <summary>
 ''' The inventory scan's progress bar. Under Mono, setting Value repaints at once on the calling
 ''' thread; the scan sets it from its worker thread, so the repaint is handed to the window's thread.
+''' So is hiding it at the scan's end, which lays out the window and resizes the list.
 ''' </summary>
 Public Class ScanProgressBar
     Inherits ProgressBar
@@ -193,6 +194,14 @@ Public Class ScanProgressBar
             BeginInvoke(New MethodInvoker(AddressOf MyBase.Refresh))
         Else
             MyBase.Refresh()
+        End If
+    End Sub
+
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        If InvokeRequired Then
+            Invoke(New MethodInvoker(Sub() MyBase.SetVisibleCore(value)))
+        Else
+            MyBase.SetVisibleCore(value)
         End If
     End Sub
 End Class
