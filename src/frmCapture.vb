@@ -128,15 +128,16 @@ Public Class frmCapture
         Dim count As Integer = files.Count()
         For i As Integer = 1 To count
             Dim info As NetFile.NetFileInfo = files.Next()
-            lvResult.Items.Add(New ListViewItem(New String() {CStr(info.FileId), info.PathName, info.UserName, CStr(info.NumLocks), CStr(info.Permissions)}))
+            lvResult.Items.Add(New ListViewItem(New String() {CStr(info.FileId), info.PathName, info.UserName, CStr(info.NumLocks), CStr(info.Permissions)})).Tag = info.FileId
         Next
         files.Close()
     End Sub
 
     Private Sub mnuDisconnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDisconnect.Click
-        If lvResult.SelectedItems.Count <> 1 Then Exit Sub
+        ' Only a row that Open files listed holds a file's id.
+        If lvResult.SelectedItems.Count <> 1 OrElse lvResult.SelectedItems(0).Tag Is Nothing Then Exit Sub
         Dim files As New NetFile
-        If files.Disconnect(CInt(lvResult.SelectedItems(0).Text)) Then
+        If files.Disconnect(lvResult.SelectedItems(0).Tag) Then
             MessageBox.Show("The file was closed.", "Disconnect file")
         Else
             MessageBox.Show("The file could not be closed.", "Disconnect file")

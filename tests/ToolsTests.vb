@@ -73,6 +73,16 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub DisconnectLeavesARowThatOpenFilesDidNotList()
+        Ui.OnUi(window, Sub()
+                            window.lvResult.Items.Add("192.0.2.162").Selected = True
+                            window.mnuDisconnect.PerformClick()
+                        End Sub)
+        Thread.Sleep(500)
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) f.GetType().Name = "MessageBoxForm")
+    End Sub
+
+    <Fact>
     Public Sub CountersListTheCategorysCountersAndShowAValue()
         Choose(window.mnuCounters)
         Ui.FillInput("Performance counters", "Processor")
