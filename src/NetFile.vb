@@ -37,7 +37,7 @@ Public Class NetFile
                                         ByVal Basepath As String, _
                                         ByVal UserName As String, _
                                         ByVal Level As Integer, _
-                                        ByRef BufPtr As Integer, _
+                                        ByRef BufPtr As IntPtr, _
                                         ByVal PrefMaxLen As Integer, _
                                         ByRef EntriesRead As Integer, _
                                         ByRef TotalEntries As Integer, _
@@ -45,7 +45,7 @@ Public Class NetFile
     End Function
 
     <DllImportAttribute("netapi32.dll", CharSet:=CharSet.Auto)> _
-    Private Shared Function NetApiBufferFree(ByVal BufPtr As Integer) As Integer
+    Private Shared Function NetApiBufferFree(ByVal BufPtr As IntPtr) As Integer
     End Function
     <DllImportAttribute("netapi32.dll", CharSet:=CharSet.Auto)> _
     Private Shared Function NetFileClose(ByVal ServerName As String, _
@@ -74,7 +74,7 @@ Public Class NetFile
     ''' </summary>
     Private Const MAX_PREFERRED_LENGTH As Integer = -1
 
-    Private BufPtr As Integer
+    Private BufPtr As IntPtr
     Private ServerName As String = ""
     Private BasePath As String = ""
     Private UserName As String = ""
@@ -85,7 +85,7 @@ Public Class NetFile
     Private FI3 As FILE_INFO_3
     Private Nf As NetFileInfo
 
-    Private CurrPtr As Integer
+    Private CurrPtr As IntPtr
     Private Entries As Integer
     Private Opened As Boolean
     Private iRet As Integer
@@ -135,7 +135,7 @@ Public Class NetFile
             Open()
         End If
         If (Entries > 0) And Opened Then
-            FI3 = CType(Marshal.PtrToStructure(New IntPtr(CurrPtr), GetType(FILE_INFO_3)), FILE_INFO_3)
+            FI3 = CType(Marshal.PtrToStructure(CurrPtr, GetType(FILE_INFO_3)), FILE_INFO_3)
 
             Nf.FileId = FI3.Fi3Id
             Nf.Permissions = FI3.Fi3Permissions
@@ -148,7 +148,7 @@ Public Class NetFile
             ' Entries sit back to back in one array, so step by the structure size. On a
             ' 32-bit process that is three Integers plus two pointers, 20 bytes, so the third
             ' entry starts at BufPtr + 40.
-            CurrPtr = CurrPtr + Marshal.SizeOf(FI3)
+            CurrPtr = IntPtr.Add(CurrPtr, Marshal.SizeOf(FI3))
             Entries = Entries - 1
 
             [Next] = Nf
