@@ -20,10 +20,11 @@ Public Class GetMACUI
         ' When no MAC is found the added text is empty. That empty sub-item is what later marks
         ' the device as missing.
         lvi.SubItems.Add(lvsi)
-        ' The caller waits until this shared count reaches the number of started workers.
-        Threading.Interlocked.Increment(tc.Tc)
         Catch ex As Exception
             
         End Try
+        ' The caller waits until this shared count reaches the number of started workers, so it
+        ' is raised on every path.
+        Threading.Interlocked.Increment(tc.Tc)
     End Sub
 End Class
