@@ -26,7 +26,8 @@ Public Class fmSettings
 
         Dim dom As System.AppDomain = System.AppDomain.CurrentDomain
         mstrCFGFile = dom.SetupInformation.ConfigurationFile
-        cmdLoadCfg.PerformClick()
+        ' Called directly: the form is not visible yet, and PerformClick clicks only a visible button.
+        cmdLoadCfg_Click(cmdLoadCfg, EventArgs.Empty)
         ListCustomSettings()
 
     End Sub
@@ -45,6 +46,7 @@ Public Class fmSettings
                 lvSettings.Items.Clear()
             End If
             cmdListAllSettings.Enabled = True
+            cmdAddNew.Enabled = True
             cmdUpdate.Enabled = True
             cmdSave.Enabled = True
             cmdUnload.Enabled = True
@@ -202,10 +204,14 @@ Public Class fmSettings
     Private Sub btnDecrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDecrypt.Click
         Dim blnAccess As Boolean
         Try
-            If Environment.UserName = "jdoe.a" Then blnAccess = True
-            If Environment.UserName = "Jdoe.A" Then blnAccess = True
-            If Environment.UserName = "jdoe" Then blnAccess = True
-            If Environment.UserName = "Jdoe" Then blnAccess = True
+            ' The account the process runs as, from the operating system without its domain:
+            ' Environment.UserName can be taken from the environment (USER under Mono).
+            Dim strUser As String = System.Security.Principal.WindowsIdentity.GetCurrent().Name
+            strUser = strUser.Substring(strUser.LastIndexOf("\") + 1)
+            If strUser = "jdoe.a" Then blnAccess = True
+            If strUser = "Jdoe.A" Then blnAccess = True
+            If strUser = "jdoe" Then blnAccess = True
+            If strUser = "Jdoe" Then blnAccess = True
             If blnAccess Then
                 Dim strResult As String
                 strResult = CStr(DeCrypttxt)
@@ -237,9 +243,12 @@ Public Class fmSettings
 
         Dim f As fmCheck = New fmCheck
         Dim k
-        Dim dd As String
+        Dim dd As String = DataFormats.Text
         Try
-            f.ShowDialog()
+            ' Cancel leaves the value as it is, and nothing is saved.
+            Dim blnOK As Boolean = (f.ShowDialog() = DialogResult.OK)
+            f.Dispose()
+            If Not blnOK Then Exit Sub
             k = System.Windows.Forms.Clipboard.GetDataObject.GetData(dd)
             Me.txtSettingValue.Focus()
             Me.txtSettingValue.Paste()

@@ -45,6 +45,19 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub AddNewSettingWritesTheFile()
+        Ui.Post(form, Sub()
+                          form.txtSettingKey.Text = "ReportDirectory"
+                          form.txtSettingValue.Text = "Reports"
+                          form.cmdAddNew.PerformClick()
+                      End Sub)
+        Assert.Equal("New setting added.", Ui.Answer(Ui.WaitForMessage(), DialogResult.OK))
+        Ui.Post(form, Sub() form.cmdSave.PerformClick())
+        Ui.Answer(Ui.WaitForMessage(), DialogResult.OK)
+        Assert.Contains("<add key=""ReportDirectory"" value=""Reports"" />", File.ReadAllText(configFile))
+    End Sub
+
+    <Fact>
     Public Sub EncryptedValueDecryptsBackButDecryptKeepsItsUserCheck()
         SelectSetting("LogDirectory")
         Ui.Post(form, Sub() form.btnCrypt.PerformClick())
@@ -70,6 +83,14 @@ Public Class SettingsTests
         Assert.Equal("Existing setting updated.", Ui.Answer(Ui.WaitForMessage(), DialogResult.OK))
         Ui.Answer(Ui.WaitForMessage(), DialogResult.OK)
         Assert.Contains("<add key=""Schedule"" value=""07:45"" />", File.ReadAllText(configFile))
+
+        ' Cancel keeps the value, whatever the clipboard holds.
+        Ui.OnUi(form, Sub() Clipboard.SetText("Feierabend"))
+        Ui.Post(form, Sub() form.btnCheck.PerformClick())
+        check = Ui.WaitFor(Of fmCheck)()
+        Ui.Post(check, Sub() check.btnCancel.PerformClick())
+        Ui.WaitUntil(Function() Not check.Visible)
+        Assert.Equal("07:45", Ui.OnUi(form, Function() form.txtSettingValue.Text))
     End Sub
 
 End Class
