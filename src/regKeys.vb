@@ -160,9 +160,8 @@ Module regKeys
         End Try
 
         key = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", True)
-        ' Not guarded by a Try: if StartMenuScrollPrograms is already absent, DeleteValue throws
-        ' and the exception reaches the caller.
-        key.DeleteValue("StartMenuScrollPrograms")
+        ' An absent StartMenuScrollPrograms is already the wanted state, so it does not throw.
+        key.DeleteValue("StartMenuScrollPrograms", False)
     End Function
 
     ''' <summary>
@@ -215,12 +214,14 @@ Module regKeys
             Try
                 Dim key As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Policies", True)
                 key.CreateSubKey("Explorer")
+                key.Close()
             Catch ex As Exception
 
             End Try
 
             Dim key2 As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", True)
             Dim sKey As String = key2.GetValue("NoClose")
+            key2.Close()
             Return (sKey)
         Catch ex As Exception
 
@@ -1200,6 +1201,7 @@ Module regKeys
             Dim key As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Policies\Microsoft", True) 'Öffnet Taste mit Rechteänderung
             Try
                 key.CreateSubKey("Internet Explorer\Control Panel") 'Erstellt SubTaste Control Panel
+                key.Close() 'Schliesst Taste
             Catch ex As Exception 'Fehler
             End Try
             key = Registry.CurrentUser.OpenSubKey("Software\Policies\Microsoft\Internet Explorer\Control Panel", True) 'Öffnet SubTaste Control Panel
@@ -2476,9 +2478,9 @@ Module regKeys
                 Case "1024"
                     Return "1024"
             End Select
-            key.Close()
 
         Catch ex As Exception
+        Finally
             ' key is Nothing when OpenSubKey found no SV10PK key, hence the check.
             If Not key Is Nothing Then key.Close()
 
@@ -2539,6 +2541,7 @@ Module regKeys
                     Return "no"
             End Select
         Catch ex As Exception
+        Finally
             If Not key Is Nothing Then key.Close()
         End Try
 
@@ -2563,6 +2566,7 @@ Module regKeys
                     Return "no"
             End Select
         Catch ex As Exception
+        Finally
             If Not key Is Nothing Then key.Close()
         End Try
     End Function
