@@ -67,7 +67,7 @@ Public Class frmFirewallAuthoApps
 
             Aplicacion_AutoriziadasN = m_profile.AuthorizedApplications
 
-            ' Any failure ends the listing silently, and rows added before it stay in the list.
+            ' Any failure ends the listing with a message, and rows added before it stay in the list.
             For Each AplicacionAutorizadas In Aplicacion_AutoriziadasN
                 Dim item = New ListViewItem
 
@@ -83,6 +83,7 @@ Public Class frmFirewallAuthoApps
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function

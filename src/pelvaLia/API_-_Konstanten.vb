@@ -32,7 +32,7 @@ Public Class API
     Public Const RESOURCETYPE_ANY As Integer = &H0
     Public Const RESOURCETYPE_DISK As Integer = &H1
     Public Const RESOURCETYPE_PRINT As Integer = &H2
-    Public Const RESOURCETYPE_UNKNOWN As Integer = &HFFFF
+    Public Const RESOURCETYPE_UNKNOWN As Integer = &HFFFFFFFF
     Public Const RESOURCEUSAGE_ALL As Integer = 0
     Public Const RESOURCEUSAGE_CONNECTABLE As Integer = &H1
     Public Const RESOURCEUSAGE_CONTAINER As Integer = &H2
