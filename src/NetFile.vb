@@ -41,7 +41,7 @@ Public Class NetFile
                                         ByVal PrefMaxLen As Integer, _
                                         ByRef EntriesRead As Integer, _
                                         ByRef TotalEntries As Integer, _
-                                        ByRef ResumeHandle As Integer) As Integer
+                                        ByRef ResumeHandle As IntPtr) As Integer
     End Function
 
     <DllImportAttribute("netapi32.dll", CharSet:=CharSet.Auto)> _
@@ -81,7 +81,7 @@ Public Class NetFile
 
     Private EntriesRead As Integer
     Private TotalEntries As Integer
-    Private ResumeHandle As Integer
+    Private ResumeHandle As IntPtr
     Private FI3 As FILE_INFO_3
     Private Nf As NetFileInfo
 
@@ -113,7 +113,7 @@ Public Class NetFile
         End If
 
         ' Resets the resume handle so the enumeration starts again from the first entry.
-        ResumeHandle = 0 'reset
+        ResumeHandle = IntPtr.Zero 'reset
 
         'Get FILE_INFO_3 level
         iRet = NetFileEnum(ServerName, BasePath, UserName, 3, BufPtr, MAX_PREFERRED_LENGTH, EntriesRead, TotalEntries, ResumeHandle)
