@@ -27,7 +27,6 @@ Public Class mainXInterface
         Dim f As New frmCapture
         Dim go As New GetSubnetList
         Dim ipcol As Collection = go.GetIPListInCollection(subnet)
-        Dim tr As New System.Threading.Thread(AddressOf ChangeColor)
 
         sbar.Panels(0).Text = "-"
         ' Clears columns as well as items.
@@ -399,7 +398,6 @@ Public Class mainRoleInterface
         Dim go As New GetSubnetList
         Dim ipcol As Collection = go.GetIPListInCollection(subnet)
 
-        Dim tr As New System.Threading.Thread(AddressOf ChangeColor)
 
         listv.Clear()
 

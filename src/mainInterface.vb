@@ -12,7 +12,6 @@ Public Class mainInterface
     ''' </summary>
     Public Sub mainStart()
     System.GC.Collect()
-        Dim thrdChangeColor As System.Threading.Thread
         'Get SubnetList and store in col
         Dim scolatart As New GetSubnetList
         Dim ScolAsString As String() 'Container
@@ -82,7 +81,6 @@ Public Class mainInterface
         Loop
 
         ' Runs only after both waits, so every MAC sub-item is already filled.
-        thrdChangeColor = New System.Threading.Thread(AddressOf ChangeColor)
         ' The window's thread recolours the list: under Mono a list changed or redrawn from two threads at once corrupts the heap.
         listv.Invoke(New MethodInvoker(AddressOf ChangeColor))
         Try
