@@ -476,8 +476,7 @@ Public Class mainRoleInterface
                     Ri.lvi = lvitem
                     Ri.tc = tc
                     mcol.Add(Ri)
-                    ' modRole's worker entry point is MainSerialNames.
-                    Dim Thread1 As New System.Threading.Thread(AddressOf Ri.MainSerialNames)
+                    Dim Thread1 As New System.Threading.Thread(AddressOf Ri.MainRoleNames)
                     Thread1.Start()
                 End If
             Catch ex As Exception

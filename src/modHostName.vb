@@ -24,9 +24,9 @@ Public Class modHostName
             host = "n.a. / unbekannt / unknown"
         End Try
 
-        Dim sub_5 As New ListViewItem.ListViewSubItem()
-        sub_5.Text = host
-        lvi.SubItems.Add(sub_5)
+        Dim NewItem As New ListViewItem.ListViewSubItem()
+        NewItem.Text = host
+        lvi.SubItems.Add(NewItem)
 
         Threading.Interlocked.Increment(tc.Tc)
     End Sub

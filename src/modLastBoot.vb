@@ -40,21 +40,21 @@ Public Class modLastBoot
             ' WMI is reached through the reverse-resolved name. A missing reverse DNS entry yields
             ' the fallback text.
             entry = System.Net.Dns.GetHostByAddress(IP)
-            host = CStr(CPUINFO(entry.HostName))
+            host = CStr(LastBootINFO(entry.HostName))
         Catch ex As Exception
             host = "unbekannt/n.a."
         End Try
 
-        Dim sub_5 As New ListViewItem.ListViewSubItem()
-        sub_5.Text = host
-        lvi.SubItems.Add(sub_5)
+        Dim NewItem As New ListViewItem.ListViewSubItem()
+        NewItem.Text = host
+        lvi.SubItems.Add(NewItem)
 
         Threading.Interlocked.Increment(tc.Tc)
     End Sub
 
-    Function CPUINFO(ByVal Hostname As String)
+    Function LastBootINFO(ByVal Hostname As String)
         ' Objekt initalisieren
-        Dim strInstallDate As String ' Hilfsvariable (Exemplare)
+        Dim strLastBootUpTime As String ' Hilfsvariable (Exemplare)
         ' Connection or enumeration errors are discarded, and the function then returns Nothing.
         Try
             objWMI = GetObject("winmgmts:\\" & Hostname)
@@ -62,13 +62,13 @@ Public Class modLastBoot
             objErgebnis = objWMI.InstancesOf("Win32_OperatingSystem")
             For Each objInstances In objErgebnis
                 Try
-                    strInstallDate = objInstances.LastBootUpTime.ToString
-                    If strInstallDate.StartsWith("") Then
-                        strInstallDate = LTrim(strInstallDate)
+                    strLastBootUpTime = objInstances.LastBootUpTime.ToString
+                    If strLastBootUpTime.StartsWith("") Then
+                        strLastBootUpTime = LTrim(strLastBootUpTime)
                     End If
                     ' The last instance wins. Because s is a field, an earlier call's value is
                     ' kept if conversion throws for every instance.
-                    s = CStr(WmiToDT(strInstallDate))
+                    s = CStr(WmiToDT(strLastBootUpTime))
                 Catch ex As Exception
                 End Try
             Next

@@ -40,19 +40,19 @@ Public Class modNET
             ' WMI is reached through the reverse-resolved name. A missing reverse DNS entry yields
             ' the fallback text.
             entry = System.Net.Dns.GetHostByAddress(IP)
-            host = CStr(CPUINFO(entry.HostName))
+            host = CStr(NETINFO(entry.HostName))
         Catch ex As Exception
             host = "unbekannt/n.a."
         End Try
 
-        Dim sub_5 As New ListViewItem.ListViewSubItem()
-        sub_5.Text = host
-        lvi.SubItems.Add(sub_5)
+        Dim NewItem As New ListViewItem.ListViewSubItem()
+        NewItem.Text = host
+        lvi.SubItems.Add(NewItem)
 
         Threading.Interlocked.Increment(tc.Tc)
     End Sub
 
-    Function CPUINFO(ByVal Hostname As String)
+    Function NETINFO(ByVal Hostname As String)
         ' Objekt initalisieren
         Dim strUsername As String ' Hilfsvariable (Exemplare)
         ' Connection or enumeration errors are discarded, and the function then returns Nothing.

@@ -33,7 +33,7 @@ Public Class modRole
     ''' <summary>
     ''' This follows the same flow as the other modules: one sub-item per call, then the counter.
     ''' </summary>
-    Public Sub MainSerialNames()
+    Public Sub MainRoleNames()
 
         Try
             entry = System.Net.Dns.GetHostByAddress(IP)
@@ -44,9 +44,9 @@ Public Class modRole
             host = "unbekannt/n.a."
         End Try
 
-        Dim sub_5 As New ListViewItem.ListViewSubItem()
-        sub_5.Text = host
-        lvi.SubItems.Add(sub_5)
+        Dim NewItem As New ListViewItem.ListViewSubItem()
+        NewItem.Text = host
+        lvi.SubItems.Add(NewItem)
 
         Threading.Interlocked.Increment(tc.Tc)
     End Sub

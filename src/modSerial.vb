@@ -40,20 +40,20 @@ Public Class modSerial
             ' WMI is reached through the reverse-resolved name. An address with no reverse DNS
             ' entry gets the fallback text even if WMI would answer.
             entry = System.Net.Dns.GetHostByAddress(IP)
-            host = CStr(osINFO(entry.HostName))
+            host = CStr(SerialINFO(entry.HostName))
         Catch ex As Exception
             host = "unbekannt/n.a."
         End Try
 
-        Dim sub_5 As New ListViewItem.ListViewSubItem()
-        sub_5.Text = host
-        lvi.SubItems.Add(sub_5)
+        Dim NewItem As New ListViewItem.ListViewSubItem()
+        NewItem.Text = host
+        lvi.SubItems.Add(NewItem)
 
         ' This count is raised only after the sub-item exists.
         Threading.Interlocked.Increment(tc.Tc)
     End Sub
 
-    Function osINFO(ByVal Hostname As String)
+    Function SerialINFO(ByVal Hostname As String)
         ' Objekt initalisieren
         Dim SerialNumber As String ' Hilfsvariable (Exemplare)
         ' Any failure to connect or enumerate is discarded, and the function then returns Nothing.
