@@ -24,9 +24,8 @@ Public Class mainXInterface
 
     Public Sub mainStart()
         GC.Collect()
-        Dim f As New frmCapture
-        Dim go As New GetSubnetList
-        Dim ipcol As Collection = go.GetIPListInCollection(subnet)
+        Dim subnetList As New GetSubnetList
+        Dim ipcol As Collection = subnetList.GetIPListInCollection(subnet)
 
         sbar.Panels(0).Text = "-"
         ' Clears columns as well as items.
@@ -327,15 +326,12 @@ Public Class mainXInterface
         Try
 
 
-            Dim API As New pelvaLia.API
-            Dim LVM As New pelvaLia.ListViewMsg
-
             Dim i As Integer
             For i = 0 To listv.Columns.Count - 1
 
                 ' Sizes each column to fit both its header and its contents, so it is done after
                 ' all text is filled in.
-                pelvaLia.API.SendMessage(listv.Handle, LVM.LVM_SETCOLUMNWIDTH, i, LVM.LVSCW_AUTOSIZE_USEHEADER)
+                pelvaLia.API.SendMessage(listv.Handle, pelvaLia.ListViewMsg.LVM_SETCOLUMNWIDTH, i, pelvaLia.ListViewMsg.LVSCW_AUTOSIZE_USEHEADER)
 
             Next
 
@@ -395,8 +391,8 @@ Public Class mainRoleInterface
 
     Public Sub mainStart()
         GC.Collect()
-        Dim go As New GetSubnetList
-        Dim ipcol As Collection = go.GetIPListInCollection(subnet)
+        Dim subnetList As New GetSubnetList
+        Dim ipcol As Collection = subnetList.GetIPListInCollection(subnet)
 
 
         listv.Clear()
@@ -495,13 +491,10 @@ Public Class mainRoleInterface
 
         Try
             sbar.Panels(0).Text = " "
-            Dim API As New pelvaLia.API
-            Dim LVM As New pelvaLia.ListViewMsg
-
             Dim i As Integer
             For i = 0 To listv.Columns.Count - 1
 
-                pelvaLia.API.SendMessage(listv.Handle, LVM.LVM_SETCOLUMNWIDTH, i, LVM.LVSCW_AUTOSIZE_USEHEADER)
+                pelvaLia.API.SendMessage(listv.Handle, pelvaLia.ListViewMsg.LVM_SETCOLUMNWIDTH, i, pelvaLia.ListViewMsg.LVSCW_AUTOSIZE_USEHEADER)
 
             Next
 

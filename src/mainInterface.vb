@@ -13,9 +13,8 @@ Public Class mainInterface
     Public Sub mainStart()
     System.GC.Collect()
         'Get SubnetList and store in col
-        Dim scolatart As New GetSubnetList
-        Dim ScolAsString As String() 'Container
-        Dim scol As Microsoft.VisualBasic.Collection = scolatart.GetIPListInCollection(subnet)
+        Dim subnetList As New GetSubnetList
+        Dim scol As Microsoft.VisualBasic.Collection = subnetList.GetIPListInCollection(subnet)
         Dim cGetmacUI As GetMACUI
         'Clear ListView
         listv.Clear()
@@ -85,15 +84,13 @@ Public Class mainInterface
         listv.Invoke(New MethodInvoker(AddressOf ChangeColor))
         Try
             sbar.Panels(0).Text = " "
-            Dim iApi As New pelvaLia.API
             Dim i As Integer
-            Dim MsgConst As New pelvaLia.ListViewMsg
             ' Auto-sizes each column to fit both its header and its contents.
             For i = 0 To (listv.Columns.Count - 1)
                 pelvaLia.API.SendMessage(listv.Handle, _
-                CType(MsgConst.LVM_SETCOLUMNWIDTH, Integer), _
-                 CType(i, Integer),  _
-                MsgConst.LVSCW_AUTOSIZE_USEHEADER)
+                pelvaLia.ListViewMsg.LVM_SETCOLUMNWIDTH, _
+                 i,  _
+                pelvaLia.ListViewMsg.LVSCW_AUTOSIZE_USEHEADER)
             Next
         Catch ex As Exception
 
