@@ -13,10 +13,10 @@ Public Class GetMACUI
         Try
         Dim gm As New GetMac
         gm.Seperator = Seperator
-        Dim asd As String = gm.GetMACStringHex(gm.GetMacAddress(IP))
+        Dim strMac As String = gm.GetMACStringHex(gm.GetMacAddress(IP))
         Dim lvsi As System.Windows.Forms.ListViewItem.ListViewSubItem
         lvsi = New System.Windows.Forms.ListViewItem.ListViewSubItem
-        lvsi.Text = asd
+        lvsi.Text = strMac
         ' When no MAC is found the added text is empty. That empty sub-item is what later marks
         ' the device as missing.
         lvi.SubItems.Add(lvsi)
