@@ -118,7 +118,7 @@ Public Class fmSettings
 
     End Sub
 
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub fmSettings_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         UnloadConfigSettings(True)
 
@@ -230,7 +230,7 @@ Public Class fmSettings
         Return cTextback
     End Function
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCrypt.Click
+    Private Sub btnCrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCrypt.Click
         Try
             Dim NeuerText As String
             NeuerText = InputBox("Bitte geben Sie den neuen Wert an!", "Neue Verschluesselung")
@@ -243,13 +243,12 @@ Public Class fmSettings
 
         Dim f As fmCheck = New fmCheck
         Dim k
-        Dim dd As String = DataFormats.Text
         Try
             ' Cancel leaves the value as it is, and nothing is saved.
             Dim blnOK As Boolean = (f.ShowDialog() = DialogResult.OK)
             f.Dispose()
             If Not blnOK Then Exit Sub
-            k = System.Windows.Forms.Clipboard.GetDataObject.GetData(dd)
+            k = System.Windows.Forms.Clipboard.GetDataObject.GetData(DataFormats.Text)
             Me.txtSettingValue.Focus()
             Me.txtSettingValue.Paste()
         Catch ex As Exception
