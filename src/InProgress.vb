@@ -31,8 +31,8 @@ Public Class InProgress
         Dim progBrush As SolidBrush
         Dim gra As Graphics
         Dim rect As RectangleF
-        Dim Brtop2bot As LinearGradientBrush
-        Dim Brbottum2top As LinearGradientBrush
+        Dim BrRight2Left As LinearGradientBrush
+        Dim BrLeft2Right As LinearGradientBrush
 
         ' The block is a quarter of the panel wide, rounded by Integer conversion: a width of 200
         ' gives 50 and 202 gives 50.
@@ -48,8 +48,8 @@ Public Class InProgress
         rect = New RectangleF(0, 0, w, progressPanel.Height)
 
         ' Each brush puts the fore colour on the leading edge of the block for its direction.
-        Brtop2bot = New LinearGradientBrush(rect, fColor, bColor, LinearGradientMode.Horizontal)
-        Brbottum2top = New LinearGradientBrush(rect, bColor, fColor, LinearGradientMode.Horizontal)
+        BrRight2Left = New LinearGradientBrush(rect, fColor, bColor, LinearGradientMode.Horizontal)
+        BrLeft2Right = New LinearGradientBrush(rect, bColor, fColor, LinearGradientMode.Horizontal)
         progBrush = New SolidBrush(bColor)
 
         Do While running
@@ -58,7 +58,7 @@ Public Class InProgress
             ' FROM LEFT TO RIGHT
             '=============================================================================================
             If pDirection = False Then
-                gra.FillRectangle(Brbottum2top, rect)
+                gra.FillRectangle(BrLeft2Right, rect)
 
                 ' The panel is drawn on its own thread, since X11 under Mono takes no drawing from
                 ' two threads at once.
@@ -84,12 +84,10 @@ Public Class InProgress
                     pDirection = True
                 End If
                 '=============================================================================================
-                ' === 1
-                '=============================================================================================
                 ' FROM RIGHT TO LEFT
                 '=============================================================================================
             Else
-                gra.FillRectangle(Brtop2bot, rect)
+                gra.FillRectangle(BrRight2Left, rect)
 
                 progressPanel.Invoke(New MethodInvoker(Sub()
                 Using panelGraphics As Graphics = progressPanel.CreateGraphics
@@ -109,14 +107,9 @@ Public Class InProgress
 
             End If
             '=============================================================================================
-            ' === 2
-            '=============================================================================================
             ' DoEvents allows us to do other things on the UI so that the freeze isn't total
             '=============================================================================================
             System.Windows.Forms.Application.DoEvents()
-            '=============================================================================================
-            ' === 3
-            '=============================================================================================
         Loop
 
     End Sub
